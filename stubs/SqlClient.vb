@@ -30,14 +30,9 @@ Namespace Global.System.Data.SqlClient
 
     Public Class SqlCommand
         Friend ReadOnly MySql As New MySqlCommand
-        Private ConnectionValue As SqlConnection
 
-        Public Property Connection As SqlConnection
-            Get
-                Return ConnectionValue
-            End Get
+        Public WriteOnly Property Connection As SqlConnection
             Set(value As SqlConnection)
-                ConnectionValue = value
                 MySql.Connection = value.MySql
             End Set
         End Property
