@@ -16,7 +16,7 @@ Public Class Form1
     Dim NewDR As SqlDataReader
 
     Private Sub cmdUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdUpdate.Click
-        Dim Att As String
+        Dim RoomSortNo As String
         Dim NewTable As DataSet
         ' Relative path, resolved against the current folder. The on-screen steps say to run the
         ' tool from the old system's DataBase folder.
@@ -99,13 +99,13 @@ Public Class Form1
             Do While OldDR.Read
                 ' Room-type codes become exactly two characters: "3" becomes "03" and "123" becomes
                 ' "23". Codes with the same last two digits therefore land on the same rs_no.
-                Att = OldDR("rs_code")
-                Do While Len(Att) < 2
-                    Att = "0" & Att
+                RoomSortNo = OldDR("rs_code")
+                Do While Len(RoomSortNo) < 2
+                    RoomSortNo = "0" & RoomSortNo
                 Loop
-                Att = Microsoft.VisualBasic.Right(Att, 2)
+                RoomSortNo = Microsoft.VisualBasic.Right(RoomSortNo, 2)
                 NewCMD.Parameters.Clear()
-                NewCMD.Parameters.AddWithValue("@rs_no", Att)
+                NewCMD.Parameters.AddWithValue("@rs_no", RoomSortNo)
                 NewCMD.CommandText = "select * from sys_room_sort where rs_no=@rs_no"
                 NewDR = NewCMD.ExecuteReader(CommandBehavior.SingleResult)
                 If NewDR.Read = True Then
@@ -135,11 +135,11 @@ Public Class Form1
             Do While OldDR.Read
                 ' Same two-character code as the room-type step, so each room points at the rs_no that
                 ' step wrote.
-                Att = OldDR("rs_code")
-                Do While Len(Att) < 2
-                    Att = "0" & Att
+                RoomSortNo = OldDR("rs_code")
+                Do While Len(RoomSortNo) < 2
+                    RoomSortNo = "0" & RoomSortNo
                 Loop
-                Att = Microsoft.VisualBasic.Right(Att, 2)
+                RoomSortNo = Microsoft.VisualBasic.Right(RoomSortNo, 2)
                 ' Old state 2 is the only occupied state (is_empty=0). 3 is empty but not clean, 4 is
                 ' under repair and 5 is hired. Any other value is treated like 1, empty and clean.
                 ' Order and lock always start at 0.
@@ -193,7 +193,7 @@ Public Class Form1
                 ' The key lookup stays open while more parameters are added. The reader must be closed
                 ' before ExecuteNonQuery, because the connection allows one open reader.
                 NewDR = NewCMD.ExecuteReader(CommandBehavior.SingleResult)
-                NewCMD.Parameters.AddWithValue("@rs_no", Att)
+                NewCMD.Parameters.AddWithValue("@rs_no", RoomSortNo)
                 NewCMD.Parameters.AddWithValue("@is_empty", IsEmpty)
                 NewCMD.Parameters.AddWithValue("@is_clean", IsClean)
                 NewCMD.Parameters.AddWithValue("@is_order", IsOrder)
