@@ -10,10 +10,7 @@ Namespace Global.System.Data.SqlClient
     Public Class SqlConnection
         Friend ReadOnly MySql As New MySqlConnection
 
-        Public Property ConnectionString As String
-            Get
-                Return MySql.ConnectionString
-            End Get
+        Public WriteOnly Property ConnectionString As String
             Set(value As String)
                 MySql.ConnectionString = value
             End Set
@@ -37,19 +34,13 @@ Namespace Global.System.Data.SqlClient
             End Set
         End Property
 
-        Public Property CommandType As CommandType
-            Get
-                Return MySql.CommandType
-            End Get
+        Public WriteOnly Property CommandType As CommandType
             Set(value As CommandType)
                 MySql.CommandType = value
             End Set
         End Property
 
-        Public Property CommandText As String
-            Get
-                Return MySql.CommandText
-            End Get
+        Public WriteOnly Property CommandText As String
             Set(value As String)
                 MySql.CommandText = Regex.Replace(value, "^\s*exec\s+(\w+)\s+(.*)$", "CALL $1($2)", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
             End Set
